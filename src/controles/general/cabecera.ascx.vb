@@ -202,11 +202,11 @@ Partial Class controles_general_cabecera
         Dim aryRutaFoto As String()
         Dim strNombre As String
         For Each strRuta As String In System.IO.Directory.GetFiles(Server.MapPath("../../plantillas/cargos"))
-            aryRutaFoto = (strRuta.Split("\"))
-            strNombre = aryRutaFoto(strRuta.Split("\").Length - 1)
+            aryRutaFoto = (strRuta.Split("\"c, "/"c))
+            strNombre = aryRutaFoto(strRuta.Split("\"c, "/"c).Length - 1)
             If IsNumeric(strNombre.Split("_")(0)) Then
-                aryRutaFoto = (strRuta.Split("\"))
-                strNombre = aryRutaFoto(strRuta.Split("\").Length - 1)
+                aryRutaFoto = (strRuta.Split("\"c, "/"c))
+                strNombre = aryRutaFoto(strRuta.Split("\"c, "/"c).Length - 1)
 
                 ' IsNumeric above guarantees the prefix converts for this loose String-to-Integer
                 ' comparison, so "007" matches 7.
