@@ -13,6 +13,7 @@
 </script>
 <!DOCTYPE html>
 <html>
+<head><meta charset="utf-8" /></head>
 <body>
     <form method="get">
         Usuario <input name="usuario" /> Sesión <input name="sesion" />
