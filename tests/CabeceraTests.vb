@@ -57,6 +57,11 @@ Public Class CabeceraTests
         ' E11 keeps pictures in gen_archivo: the user's is copied to archivos/temp and served from there.
         Assert.Contains("src=""http://127.0.0.1:8080/archivos/temp/10_carlos.png""", Navegador.f_str_control(html, "imgCargo"))
         Assert.Equal(200, nav.f_int_estado("http://127.0.0.1:8080/archivos/temp/10_carlos.png"))
+
+        ' A postback that keeps the company, like any other of the host page, renders it again with the header's script.
+        res = nav.f_res_cambiarEmpresa("E11")
+        Assert.Equal(HttpStatusCode.OK, res.StatusCode)
+        Assert.Contains("<script src=""../../js/Interfaz/cabecera.js?", res.Content.ReadAsStringAsync().Result)
     End Sub
 
     <Fact>

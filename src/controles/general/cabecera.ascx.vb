@@ -28,10 +28,10 @@ Partial Class controles_general_cabecera
 
 #Region "Eventos"
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' The version in the query string gives a new script URL for each application version.
+        ' Registered on postbacks too, as the page renders only the includes of its own request.
+        ScriptManager.RegisterClientScriptInclude(Me.Page, GetType(System.Web.UI.Page), "cabecera", "../../js/Interfaz/cabecera.js?" + Aplicacion.f_str_version())
         If Not IsPostBack Then
-            ' The version in the query string gives a new script URL for each application version.
-            ScriptManager.RegisterClientScriptInclude(Me.Page, GetType(System.Web.UI.Page), "cabecera", "../../js/Interfaz/cabecera.js?" + Aplicacion.f_str_version())
-
             ' Must run before s_infoUsuario, which reads drpEmpresa.SelectedItem and Items.
             Call s_inicializarDRP()
             s_infoUsuario()
