@@ -88,10 +88,10 @@ Partial Class controles_general_cabecera
             sub_obtenerDatosVersion()
 
             lblPerfilT.Text = New seg_perfil(usr.a_int_id_perfil, 1).a_str_perfil
-            Dim pantallaTercero As String
+            Dim strManejoArchivo As String
             ' "0" means pictures are read from folders under archivos; any other value reads them
             ' from gen_archivo.
-            pantallaTercero = Aplicacion.f_str_parametroGeneral(enu_config.manejoArchivos.ToString, "general", f_str_empresaActual(gen_archivo.cs_str_table))
+            strManejoArchivo = Aplicacion.f_str_parametroGeneral(enu_config.manejoArchivos.ToString, "general", f_str_empresaActual(gen_archivo.cs_str_table))
 
             Dim strNombreEmpresa As String = ""
             Dim intIdTercero As Integer = 0
@@ -120,7 +120,7 @@ Partial Class controles_general_cabecera
                 lbl_empresa.Text = strNombreEmpresa
                 lbl_empresaT.Text = strNombreEmpresa
 
-                If pantallaTercero = "0" Then
+                If strManejoArchivo = "0" Then
                     img_cliente.Src = f_str_fotoDesdeArchivoLogo(ter_tercero.cs_str_table,
                                                                  intIdTercero)
                 Else
@@ -171,7 +171,7 @@ Partial Class controles_general_cabecera
                     lbl_empresa.Text = strNombreEmpresa
                     lbl_empresaT.Text = strNombreEmpresa
 
-                    If pantallaTercero = "0" Then
+                    If strManejoArchivo = "0" Then
                         img_cliente.Src = f_str_fotoDesdeArchivoLogo(ter_tercero.cs_str_table,
                                                                                      intIdTercero)
                     Else
