@@ -198,7 +198,6 @@ Partial Class controles_general_cabecera
     ''' GetFiles order wins, and "" means none.
     ''' </summary>
     Public Function f_str_nombreImagen(ByVal p_int_idCargo As Integer) As String
-        Dim strIdEncontrado As String = ""
         Dim aryRutaFoto As String()
         Dim strNombre As String
         For Each strRuta As String In System.IO.Directory.GetFiles(Server.MapPath("../../plantillas/cargos"))
